@@ -7,7 +7,7 @@ Namespace DevExpress
 
     Public Class LookAndFeel
         Public Property SkinName As String
-        Public Property UseDefaultLookAndFeel As Boolean = True
+        Public Property UseDefaultLookAndFeel As Boolean
     End Class
 
     Public Class Appearance

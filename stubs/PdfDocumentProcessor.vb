@@ -13,7 +13,7 @@ Namespace DevExpress.Pdf
 
         Public ReadOnly Property Document As PdfDocument
 
-        ''' <summary>Reads the whole file; inMemory is accepted and has no other effect.</summary>
+        ''' <summary>inMemory is accepted and has no effect here.</summary>
         Public Sub LoadDocument(path As String, inMemory As Boolean)
             _Document = PdfReader.Open(path, PdfDocumentOpenMode.Import)
         End Sub
