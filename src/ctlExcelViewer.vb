@@ -59,10 +59,12 @@ Public Class ctlExcelViewer
     Public Function PrintDocument(Optional ShowDialog As Boolean = True) As Boolean
 
         PrintDocument = False
-        ' True once the print dialog has been shown, whatever the user chose there; False when
-        ' printing is unavailable.
+        ' False when printing is unavailable or the print dialog is cancelled.
         If devExcelViewer.IsPrintingAvailable Then
-            devExcelViewer.ShowPrintDialog()
+            Using dialog As New PrintDialog
+                If ShowDialog AndAlso dialog.ShowDialog() <> DialogResult.OK Then Return False
+                devExcelViewer.Print(dialog.PrinterSettings)
+            End Using
             PrintDocument = True
         End If
 

@@ -63,8 +63,11 @@ Public Class ctlPDFViewer
 
         Dim pSettings As PdfPrinterSettings = Nothing
         devPdfViewer.ShowPrintStatusDialog = False
-        ' Returns True whenever Print returns without throwing.
-        devPdfViewer.Print()
+        Using dialog As New PrintDialog
+            If ShowDialog AndAlso dialog.ShowDialog() <> DialogResult.OK Then Return False
+            pSettings = New PdfPrinterSettings(dialog.PrinterSettings)
+        End Using
+        devPdfViewer.Print(pSettings)
         PrintDocument = True
     End Function
 

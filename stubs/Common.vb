@@ -41,6 +41,13 @@ Namespace DevExpress
             End Using
         End Sub
 
+        ''' <summary>Prints all count pages as placeholders, or FromPage to ToPage when the range is SomePages.</summary>
+        Sub PrintPlaceholders(settings As PrinterSettings, count As Integer, showStatus As Boolean)
+            Dim first As Integer = 1, last As Integer = count
+            If settings.PrintRange = PrintRange.SomePages Then first = settings.FromPage : last = settings.ToPage
+            Print(settings, first, last, showStatus, Sub(g, bounds, page) DrawPlaceholder(g, bounds, page, count))
+        End Sub
+
         ''' <summary>
         ''' Rendering PDF pages is not rebuilt: a page is shown and printed as its number and the
         ''' page count.

@@ -65,14 +65,8 @@ Namespace DevExpress.Pdf
             output.Write(bytes, 0, bytes.Length)
         End Sub
 
-        ''' <summary>Prints all pages, or FromPage to ToPage when the range is SomePages.</summary>
         Public Sub Print(settings As PdfPrinterSettings)
-            Dim printer As PrinterSettings = settings.Settings
-            Dim count As Integer = Document.PageCount
-            Dim first As Integer = 1, last As Integer = count
-            If printer.PrintRange = PrintRange.SomePages Then first = printer.FromPage : last = printer.ToPage
-            PagePrinter.Print(printer, first, last, False,
-                              Sub(g, bounds, page) PagePrinter.DrawPlaceholder(g, bounds, page, count))
+            PagePrinter.PrintPlaceholders(settings.Settings, Document.PageCount, False)
         End Sub
 
     End Class

@@ -2,6 +2,7 @@
 ' keeps the view settings as set, and shows and prints each page as a placeholder.
 Imports System.IO
 Imports PdfSharp.Pdf
+Imports DevExpress.Pdf
 Imports PdfSharp.Pdf.IO
 
 Namespace DevExpress.XtraPdfViewer
@@ -85,10 +86,8 @@ Namespace DevExpress.XtraPdfViewer
             Invalidate()
         End Sub
 
-        ''' <summary>Prints every page on the default printer.</summary>
-        Public Sub Print()
-            PagePrinter.Print(New PrinterSettings(), 1, PageCount, ShowPrintStatusDialog,
-                              Sub(g, bounds, page) PagePrinter.DrawPlaceholder(g, bounds, page, PageCount))
+        Public Sub Print(settings As PdfPrinterSettings)
+            PagePrinter.PrintPlaceholders(settings.Settings, PageCount, ShowPrintStatusDialog)
         End Sub
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)

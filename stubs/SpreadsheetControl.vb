@@ -59,15 +59,11 @@ Namespace DevExpress.XtraSpreadsheet
             End Using
         End Sub
 
-        ''' <summary>Prints the grid as shown on the printer chosen in the print dialog.</summary>
-        Public Sub ShowPrintDialog()
-            Using dialog As New PrintDialog() With {.Document = New PrintDocument(), .UseEXDialog = True}
-                If dialog.ShowDialog() = DialogResult.OK Then
-                    Using image As New Bitmap(Width, Height)
-                        DrawToBitmap(image, New Rectangle(Point.Empty, Size))
-                        PagePrinter.Print(dialog.PrinterSettings, 1, 1, False, Sub(g, bounds, page) g.DrawImage(image, bounds.Location))
-                    End Using
-                End If
+        ''' <summary>Prints the grid as shown.</summary>
+        Public Sub Print(settings As PrinterSettings)
+            Using image As New Bitmap(Width, Height)
+                DrawToBitmap(image, New Rectangle(Point.Empty, Size))
+                PagePrinter.Print(settings, 1, 1, False, Sub(g, bounds, page) g.DrawImage(image, bounds.Location))
             End Using
         End Sub
 

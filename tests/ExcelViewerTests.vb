@@ -44,6 +44,13 @@ Public Class ExcelViewerTests
     End Sub
 
     <Fact>
+    Public Sub PrintDocumentAsksOnlyWhenToldAndNotOnCancel()
+        _viewer.LoadDocument(Data("stock.xlsx"))
+        Assert.Equal(1, PrintedPages(Sub() Assert.Equal(0, Dialogs(Sub() Assert.True(_viewer.PrintDocument(False))))))
+        Assert.Equal(1, Dialogs(Sub() Assert.False(_viewer.PrintDocument())))
+    End Sub
+
+    <Fact>
     Public Sub DragOverKeepsTheHostsEffectUntilDragLeave()
         Dim dropped As Boolean = False
         AddHandler _viewer.DragEnter, Sub(sender, e) e.Effect = DragDropEffects.Copy

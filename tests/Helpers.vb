@@ -52,6 +52,23 @@ Module Helpers
         Throw New TimeoutException("Nothing was printed to " & folder.FullName)
     End Function
 
+    ''' <summary>Runs show, cancelling each dialog that it opens, and returns how many it opened.</summary>
+    Function Dialogs(show As Action) As Integer
+        Dim opened As New HashSet(Of Form)
+        Using timer As New Timer() With {.Interval = 300}
+            AddHandler timer.Tick,
+                Sub()
+                    For Each dialog As Form In Application.OpenForms.Cast(Of Form)().Where(Function(form) form.Modal).ToArray()
+                        opened.Add(dialog)
+                        dialog.DialogResult = DialogResult.Cancel
+                    Next
+                End Sub
+            timer.Start()
+            show()
+        End Using
+        Return opened.Count
+    End Function
+
     ''' <summary>Raises an event of target as Windows Forms does, through its On method.</summary>
     Sub Raise(target As Control, name As String, e As EventArgs)
         GetType(Control).GetMethod("On" & name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {e})

@@ -55,9 +55,10 @@ Public Class PdfViewerTests
     End Sub
 
     <Fact>
-    Public Sub PrintDocumentPrintsOnTheDefaultPrinter()
+    Public Sub PrintDocumentAsksOnlyWhenToldAndNotOnCancel()
         _viewer.LoadDocument(Pdf(3))
-        Assert.Equal(3, PrintedPages(Sub() Assert.True(_viewer.PrintDocument())))
+        Assert.Equal(3, PrintedPages(Sub() Assert.Equal(0, Dialogs(Sub() Assert.True(_viewer.PrintDocument(False))))))
+        Assert.Equal(1, Dialogs(Sub() Assert.False(_viewer.PrintDocument())))
     End Sub
 
     <Fact>
