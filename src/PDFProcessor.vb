@@ -27,8 +27,7 @@ Public Class PDFProcessor
 
         Dim bRet As Boolean = False
         Try
-            Using PrintDialog1 As New PrintDialog
-                Dim documentProcessor As New PdfDocumentProcessor
+            Using PrintDialog1 As New PrintDialog, documentProcessor As New PdfDocumentProcessor
                 If Filestream IsNot Nothing Then
                     documentProcessor.LoadDocument(Filestream, True)
                 Else
@@ -83,20 +82,21 @@ Public Class PDFProcessor
 
         Dim bRet As Boolean
         Try
-            Dim documentProcessor As New PdfDocumentProcessor
-            'Specify the destination file name for the new document.
-            documentProcessor.CreateEmptyDocument(DestPDFFileName)
+            Using documentProcessor As New PdfDocumentProcessor
+                'Specify the destination file name for the new document.
+                documentProcessor.CreateEmptyDocument(DestPDFFileName)
 
-            ' Files are appended in the given order. Missing files and names not ending in
-            ' lowercase ".pdf" are skipped silently, so the result may contain no pages and still
-            ' return True.
-            For Each f As String In FileNames
-                If File.Exists(f) AndAlso f.EndsWith(".pdf") Then
-                    documentProcessor.AppendDocument(f)
-                End If
-            Next
+                ' Files are appended in the given order. Missing files and names not ending in
+                ' lowercase ".pdf" are skipped silently, so the result may contain no pages and still
+                ' return True.
+                For Each f As String In FileNames
+                    If File.Exists(f) AndAlso f.EndsWith(".pdf") Then
+                        documentProcessor.AppendDocument(f)
+                    End If
+                Next
 
-            documentProcessor.CloseDocument()
+                documentProcessor.CloseDocument()
+            End Using
             bRet = True
         Catch ex As Exception
             outErrorString = ex.Message

@@ -8,6 +8,7 @@ Imports PdfSharp.Pdf.IO
 Namespace DevExpress.Pdf
 
     Public Class PdfDocumentProcessor
+        Implements IDisposable
 
         Private _output As Stream
 
@@ -67,6 +68,14 @@ Namespace DevExpress.Pdf
 
         Public Sub Print(settings As PdfPrinterSettings)
             PagePrinter.PrintPlaceholders(settings.Settings, Document.PageCount, False)
+        End Sub
+
+        ''' <summary>Releases the document, and the file of CreateEmptyDocument unwritten when CloseDocument was not reached.</summary>
+        Public Sub Dispose() Implements IDisposable.Dispose
+            If _output IsNot Nothing Then _output.Dispose()
+            _output = Nothing
+            If Document IsNot Nothing Then Document.Dispose()
+            _Document = Nothing
         End Sub
 
     End Class
