@@ -37,15 +37,12 @@ Namespace DevExpress.Pdf
             End Using
         End Sub
 
-        ''' <summary>Writes the document that CreateEmptyDocument started.</summary>
+        ''' <summary>Writes the document that CreateEmptyDocument started, then releases it.</summary>
         Public Sub CloseDocument()
             If _output IsNot Nothing Then
-                Using _output
-                    If Document.PageCount = 0 Then WriteEmptyDocument(_output) Else Document.Save(_output, False)
-                End Using
-                _output = Nothing
+                If Document.PageCount = 0 Then WriteEmptyDocument(_output) Else Document.Save(_output, False)
             End If
-            _Document = Nothing
+            Dispose()
         End Sub
 
         ''' <summary>
