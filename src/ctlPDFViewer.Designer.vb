@@ -36,11 +36,11 @@ Partial Class ctlPDFViewer
         Me.devPdfViewer.LookAndFeel.SkinName = "Office 2013 Light Gray"
         Me.devPdfViewer.LookAndFeel.UseDefaultLookAndFeel = False
         Me.devPdfViewer.Name = "devPdfViewer"
-        Me.devPdfViewer.NavigationPaneInitialVisibility = CType(1, DevExpress.XtraPdfViewer.PdfNavigationPaneVisibility)
-        Me.devPdfViewer.NavigationPanePageVisibility = CType(0, DevExpress.XtraPdfViewer.PdfNavigationPanePageVisibility)
+        Me.devPdfViewer.NavigationPaneInitialVisibility = DevExpress.XtraPdfViewer.PdfNavigationPaneVisibility.Hidden
+        Me.devPdfViewer.NavigationPanePageVisibility = DevExpress.XtraPdfViewer.PdfNavigationPanePageVisibility.None
         Me.devPdfViewer.Size = New System.Drawing.Size(703, 482)
         Me.devPdfViewer.TabIndex = 0
-        Me.devPdfViewer.ZoomMode = CType(3, DevExpress.XtraPdfViewer.PdfZoomMode)
+        Me.devPdfViewer.ZoomMode = DevExpress.XtraPdfViewer.PdfZoomMode.FitToWidth
         '
         'ctlPDFViewer
         '

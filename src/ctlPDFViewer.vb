@@ -103,13 +103,13 @@ Public Class ctlPDFViewer
     ''' Runs after every load so each document opens at ZoomFactor, scrolled to the top-left.
     ''' </summary>
     Private Sub InitViewer()
-        devPdfViewer.ZoomMode = CType(3, DevExpress.XtraPdfViewer.PdfZoomMode)
-        devPdfViewer.ZoomMode = CType(0, DevExpress.XtraPdfViewer.PdfZoomMode)
+        devPdfViewer.ZoomMode = DevExpress.XtraPdfViewer.PdfZoomMode.FitToWidth
+        devPdfViewer.ZoomMode = DevExpress.XtraPdfViewer.PdfZoomMode.Custom
         devPdfViewer.ZoomFactor = ZoomFactor
         devPdfViewer.VerticalScrollPosition = 0
         devPdfViewer.HorizontalScrollPosition = 0
         devPdfViewer.ContentMinMargin = 3
-        devPdfViewer.ContentMarginMode = CType(1, DevExpress.XtraPdfViewer.PdfContentMarginMode)
+        devPdfViewer.ContentMarginMode = DevExpress.XtraPdfViewer.PdfContentMarginMode.MinMargin
     End Sub
 
     ''' <summary>
